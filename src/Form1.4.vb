@@ -1,8 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public xo, omega, tc, Leff, Teff, Hd, kk, k1, k1h, k1h1, delta, ht, d, H, TT, time, dt, slope,
-        Ewave, U, mu As Double
+    Public xo As Double
 
 
     Public Sub Bem2D(ByVal U As Double, ByVal x() As Double, ByVal z() As Double, ByVal s() As Double, ByVal n1 As Integer, ByVal n2 As Integer, ByVal n3 As Integer, ByVal n4 As Integer, ByVal nfr1 As Integer, ByVal nfr2 As Integer, ByVal d As Double, ByVal slope As Double, ByVal f1() As Double, ByVal f1b() As Double, ByVal f2() As Double, ByVal f2b() As Double, ByVal f3() As Double, ByVal f4() As Double, ByVal b() As Double)
