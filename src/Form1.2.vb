@@ -128,7 +128,6 @@ Partial Public Class Form1
             SolitonProperty(d, H)
             Period.Text = Teff.ToString("f3")
             WaveL.Text = Leff.ToString("f3")
-            Period.Text = TT.ToString("f3")
             Wheight.Text = H.ToString("f3")
             ' Depth-to-length stays hidden for solitons and spectral waves until Button5_Click
             ' makes it visible again.

@@ -25,6 +25,7 @@ Partial Public Class Form1
         nd3 = Integer.Parse(Node3.Text)
         nd4 = Integer.Parse(Node4.Text)
         displ = Double.Parse(Disp.Text)
+        mu = displ
         nfr1 = Integer.Parse(Nodefr1.Text)
         nfr2 = Integer.Parse(Nodefr2.Text)
         rr = Double.Parse(RatioG.Text)
@@ -251,6 +252,12 @@ Partial Public Class Form1
             End If
             If Wtype = "BMS" Then
                 Call BMSWave(time, tmin, tmax, H, TT, nSpec)
+            End If
+            If Wtype = "Stokes" Then
+                Call StokesWave(time, d, H, TT)
+            End If
+            If Wtype = "Hyperbolic" Then
+                Call HyperbolicWave(time, d, H, TT)
             End If
             ' Every node of the first segment gets the same boundary value U.
             For i = 1 To nd1

@@ -534,7 +534,7 @@ Partial Public Class Form1
         Next
 
         For i = 1 To n4
-            f3b(n4) = 0.0
+            f4b(n4) = 0.0
         Next
         For inn = 1 To id
             If inn = 1 Then
@@ -598,7 +598,7 @@ Partial Public Class Form1
                 ' The squared shape weights sum to 2 + 2/3 = 8/3. Dividing by 16 gives s/6 for the
                 ' a*c term, which is half the exact integral s/3 of the squared shape function.
                 Vxc = ((1 + zg) * (1 + zg) + (1 - zg) * (1 - zg)) * a * c
-                Vxu = 2 * (1 - zg * (1 - zg)) * (a * g + e * c)
+                Vxu = 2 * (1 - zg * zg) * (a * g + e * c)
                 Vxw = ((1 - zg) * (1 - zg) + (1 + zg) * (1 + zg)) * e * g
                 PTT += (Vxc + Vxu + Vxw) * sjj / 16
 

@@ -351,7 +351,7 @@ Partial Class Form1
         '
         Me.CheckedListBox1.BackColor = System.Drawing.Color.SeaShell
         Me.CheckedListBox1.FormattingEnabled = True
-        Me.CheckedListBox1.Items.AddRange(New Object() {"Regular", "Soliton", "JONSWAP", "BM0", "BMS"})
+        Me.CheckedListBox1.Items.AddRange(New Object() {"Regular", "Soliton", "JONSWAP", "BM0", "BMS", "Stokes", "Hyperbolic"})
         Me.CheckedListBox1.Location = New System.Drawing.Point(38, 408)
         Me.CheckedListBox1.Name = "CheckedListBox1"
         Me.CheckedListBox1.Size = New System.Drawing.Size(131, 139)
