@@ -27,6 +27,13 @@ Friend Module FormDriver
         Return form.Controls(name).Text
     End Function
 
+    ''' <summary>Asserts each box's text, given as name, text, name, text and so on.</summary>
+    Sub AssertBoxes(form As Form, ParamArray namesAndTexts As String())
+        For i = 0 To namesAndTexts.Length - 1 Step 2
+            Assert.Equal(namesAndTexts(i + 1), Box(form, namesAndTexts(i)))
+        Next
+    End Sub
+
     Function Shown(form As Form, name As String) As Boolean
         Return form.Controls(name).Visible
     End Function

@@ -8,11 +8,8 @@ Public Class JobTests
         Dim form = OpenForm("Regular")
         Press(form, "Button1")
         Assert.Equal("Regular", form.Wtype)
-        Dim expected = {"Depthp", "1", "Channelp", "60", "SlopeL", "0", "Disp", "0", "Nodefr1", "3",
-                        "Nodefr2", "10", "ShowV", "no", "ShowP", "yes", "Depth", "1"}
-        For i = 0 To expected.Length - 1 Step 2
-            Assert.Equal(expected(i + 1), Box(form, expected(i)))
-        Next
+        AssertBoxes(form, "Depthp", "1", "Channelp", "60", "SlopeL", "0", "Disp", "0", "Nodefr1", "3",
+                    "Nodefr2", "10", "ShowV", "no", "ShowP", "yes", "Depth", "1")
 
         For Each spectral In {"JONSWAP", "BM0", "BMS"}
             form = OpenForm(spectral)
@@ -36,11 +33,8 @@ Public Class JobTests
     Public Sub SettingUpTheTankFillsTheWaveInputs()
         Dim form = OpenForm("Regular")
         Press(form, "Button1", "Button2")
-        Dim expected = {"Periodp", "3", "Wheightp", "0.2", "Timestepp", "0.01", "RatioG", "1",
-                        "NumberS", "64", "MinP", "1", "MaxP", "10"}
-        For i = 0 To expected.Length - 1 Step 2
-            Assert.Equal(expected(i + 1), Box(form, expected(i)))
-        Next
+        AssertBoxes(form, "Periodp", "3", "Wheightp", "0.2", "Timestepp", "0.01", "RatioG", "1",
+                    "NumberS", "64", "MinP", "1", "MaxP", "10")
         ' The default coefficient 0 hides the dissipation zone.
         For Each name In {"Nodefr1", "Nodefr2", "Zone1", "Zone2"}
             Assert.False(Shown(form, name), name)
@@ -58,12 +52,9 @@ Public Class JobTests
     Public Sub WaveSettingsScaleTheWaveAndCountTheNodes()
         Dim form = OpenForm("Regular")
         Press(form, "Button1", "Button2", "Button3")
-        Dim expected = {"Node1", "21", "Node2", "181", "Node3", "21", "Node4", "181",
-                        "Guage1", "20", "Guage2", "146", "Guage3", "151", "Guage4", "166",
-                        "Wheight", "0.200", "Period", "3.000", "WaveL", "8.693", "DtoL", "0.115"}
-        For i = 0 To expected.Length - 1 Step 2
-            Assert.Equal(expected(i + 1), Box(form, expected(i)))
-        Next
+        AssertBoxes(form, "Node1", "21", "Node2", "181", "Node3", "21", "Node4", "181",
+                    "Guage1", "20", "Guage2", "146", "Guage3", "151", "Guage4", "166",
+                    "Wheight", "0.200", "Period", "3.000", "WaveL", "8.693", "DtoL", "0.115")
 
         form = OpenForm("Soliton")
         Press(form, "Button1", "Button2", "Button3")
