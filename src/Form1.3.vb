@@ -133,7 +133,8 @@ Partial Public Class Form1
         Ux = 0.0
         Wz = 0.0
         PP = 0.0
-        ' This loop has no exit. Each pass draws one time step and then clears the picture.
+        ' Each pass draws one time step and then clears the picture. The loop ends when the form
+        ' is closed.
         Do
             pen.Color = Color.Red
             pen.Width = 5
@@ -352,6 +353,9 @@ Partial Public Class Form1
                 Next
             Next
 
+            ' The form handles its messages here, which also shows the frame during the pause below.
+            Application.DoEvents()
+            If IsDisposed Then Exit Do
             ' Each pass of the body adds 2 to i, j and jj, because Integer + 1.414 rounds to +1
             ' twice. The inner loop therefore runs about 333,334 times and the outer loops end
             ' after about two inner passes, which pauses each frame.

@@ -40,8 +40,8 @@ Friend Module FormDriver
 
     ''' <summary>
     ''' Sets up a 10 m tank through buttons 1, 2, 3 and 6, with the boxes that `edit` fills before
-    ''' Button2, then presses Button4 on the form's own STA thread. Its loop has no exit, so the
-    ''' thread is ended once the run has taken `steps` time steps.
+    ''' Button2, then presses Button4 on the form's own STA thread, and closes the form once the run
+    ''' has taken `steps` time steps: the run must then end.
     ''' </summary>
     Function Run(waveType As String, steps As Integer, Optional edit As Action(Of Form1) = Nothing) As Form1
         Dim form As Form1 = Nothing
@@ -68,9 +68,11 @@ Friend Module FormDriver
             (form Is Nothing OrElse form.time < (steps - 0.5) * form.dt)
             Thread.Sleep(20)
         Loop
-        runner.Abort()
-        runner.Join()
+        If runner.IsAlive AndAlso form IsNot Nothing Then form.BeginInvoke(New Action(AddressOf form.Close))
+        Dim ended = runner.Join(TimeSpan.FromSeconds(30))
+        If Not ended Then runner.Abort() : runner.Join()
         If failure IsNot Nothing Then Throw New Exception("the run failed", failure)
+        Assert.True(ended, "the run went on after its form was closed")
         Assert.True(form IsNot Nothing AndAlso form.time >= (steps - 0.5) * form.dt, "the run took no steps")
         Return form
     End Function
