@@ -42,10 +42,10 @@ Partial Public Class Form1
         TT = Tp / Math.Sqrt(Lscale)
         dt = Tst / Math.Sqrt(Lscale)
         d = Dp / Lscale
-        ' A depth of zero makes these divisions infinite or NaN, and CInt then throws
-        ' OverflowException. CInt rounds halves to even.
-        tmin = CInt(minTime / Lscale)
-        tmax = CInt(maxTime / Lscale)
+        ' The period range is a time, so it is scaled like TT. A depth of zero makes these
+        ' divisions infinite or NaN.
+        tmin = minTime / Math.Sqrt(Lscale)
+        tmax = maxTime / Math.Sqrt(Lscale)
 
         ' Nodes per unit length drop as the model period grows: 4 up to TT = 2, 3 up to 4, then 2.
         ' With xls = 60 and sc = 4, n2 = 241.

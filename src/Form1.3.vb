@@ -44,8 +44,8 @@ Partial Public Class Form1
         H = WH / g
         d = depth / g
         TT = TP / Math.Sqrt(g)
-        tmin = Pmin / g
-        tmax = Pmax / g
+        tmin = Pmin / Math.Sqrt(g)
+        tmax = Pmax / Math.Sqrt(g)
         dt = delt / Math.Sqrt(g)
         xls = WX
         slope = slp

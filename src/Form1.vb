@@ -99,7 +99,7 @@ Partial Public Class Form1
     ''' </summary>
     Public n1, n2, n3, n4, np, nfr1, nfr2, index As Integer
     Public n11, n21, n31, n41, np2, np3, ns, ns2, ns3, nfr As Integer
-    Public tmin, tmax As Integer
+    Public tmin, tmax As Double
     Public xjj, zjj, sj, sjj, hh, gg, ck, h1, h2, g1, g2 As Double
     Public xx, zz, xi, zi, xj, zj, xii, zii, x1, x2 As Double
     Public z1, z2, xe1, xe2, ze1, ze2, r, t, az, sn, cs As Double

@@ -67,6 +67,12 @@ Public Class JobTests
         Assert.Equal("1.000", Box(form, "MinPeriod"))
         Assert.Equal("10.000", Box(form, "MaxPeriod"))
         Assert.False(Shown(form, "DtoL"))
+        ' Periods are times, so a 4 m prototype depth halves them.
+        form = OpenForm("JONSWAP")
+        Press(form, "Button1")
+        form.Controls("Depthp").Text = "4"
+        Press(form, "Button2", "Button3")
+        AssertBoxes(form, "Period", "1.500", "MinPeriod", "0.500", "MaxPeriod", "5.000")
 
         ' A slope longer than 10 gets its own node density; the bottom keeps the rest.
         form = OpenForm("Regular")
@@ -94,12 +100,16 @@ Public Class JobTests
         Dim top = Enumerable.Range(22, 31).Max(Function(i) form.z(i))
         Assert.True(top > 0.0, "the free surface stayed flat")
 
-        ' A damping coefficient and a slope: the coefficient reaches the run, which goes on alike.
+        ' A damping coefficient, a slope and a 4 m depth: the coefficient reaches the run, which
+        ' goes on alike, and the period range is scaled by the depth's square root.
         form = Run("Regular", 4, Sub(f)
                                      f.Controls("Disp").Text = "0.5"
                                      f.Controls("SlopeL").Text = "5"
+                                     f.Controls("Depthp").Text = "4"
                                  End Sub)
         Assert.Equal(0.5, form.mu)
+        Assert.Equal(0.5, form.tmin)
+        Assert.Equal(5.0, form.tmax)
         Assert.True(form.x(1) < 10.0)
         Assert.True(Enumerable.Range(22, 31).Max(Function(i) form.z(i)) > 0.0)
     End Sub
