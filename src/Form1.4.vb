@@ -448,7 +448,7 @@ Partial Public Class Form1
         th = Math.Tanh(kd)
         r1 = d1 * d1 * d1 * d1
         r2 = c01 * c01
-        r3 = c02 * c02
+        r3 = r2 * r2
 
         '1st
         z1 = b1 / d1
@@ -762,7 +762,7 @@ Partial Public Class Form1
         b7 = 5 * (8 * Math.Pow(a1, 4) - 8 * Math.Pow(a1, 2) + 9)
         b8 = 6 * kd / b2 * (8 * Math.Pow(a1, 4) + 16 * Math.Pow(a1, 2) - 3)
 
-        C3 = Math.Sqrt((1 + Math.Pow(k * a, 2) * (b3 + 8) / Math.Pow(a1, 4)) * 9.8 / k * b5)
+        C3 = Math.Sqrt((1 + Math.Pow(k * a, 2) * (b3 + 8) / 8 / Math.Pow(b4, 4)) * 9.8 / k * b5)
         Cg3 = c0 / 2 * (b6 + Math.Pow(k * a, 2) / 32 / Math.Pow(b4, 4) * (b7 - b8))
         k3 = k
         L3 = 9.81 * T * T / twoPi * b5 * (1 + (Math.Pow((k * a), 2) * (b3 + 8)) / 8 / Math.Pow(b4, 4))

@@ -76,6 +76,8 @@ Public Class CalculationTests
         form.Newton3(0.2, 4.0, form.kd, form.k, form.C)
         Assert.True(form.L3 > form.L * 1.001, "a finite height lengthens the wave")
         Assert.True(form.H3 > 0.2)
+        ' The celerity carries the same third-order correction as the length.
+        Near(form.L3 / form.L, form.C3 ^ 2 * form.k / 9.8 / Math.Tanh(form.kd), 0.000001)
     End Sub
 
     <Fact>
@@ -97,6 +99,10 @@ Public Class CalculationTests
         form.StokesWave(0.0, 1.0, 0.002, 3.0)
         Near(-0.001 * (2 * Math.PI / 3.0) / Math.Tanh(form.kd), form.U, 0.001)
         Near(form.C, form.C_Stokes, 0.0001)
+        ' At a finite height the celerity carries Newton3's third-order correction of the length.
+        form.StokesWave(0.0, 1.0, 0.2, 3.0)
+        form.Newton3(0.2, 3.0, form.kd, form.k, form.C)
+        Near(form.L3 / form.L, form.C_Stokes ^ 2 * form.k / 9.81 / Math.Tanh(form.kd), 0.000001)
     End Sub
 
     <Fact>
