@@ -530,11 +530,11 @@ Partial Public Class Form1
         np3 = np2 + n3
 
         For i = 1 To n3
-            f3b(n3) = 0.0
+            f3b(i) = 0.0
         Next
 
         For i = 1 To n4
-            f4b(n4) = 0.0
+            f4b(i) = 0.0
         Next
         For inn = 1 To id
             If inn = 1 Then

@@ -262,6 +262,14 @@ Public Class CalculationTests
         For i = 7 To 27
             form.z(i) = 0.1
         Next
+        ' The end wall and the bottom are taken as closed, whatever their normal derivatives hold.
+        For i = 1 To 6
+            form.f3(i) = 1.0
+            form.f3b(i) = 1.0
+        Next
+        For i = 1 To 21
+            form.f4b(i) = 1.0
+        Next
         form.Check(form.f1, form.f1b, form.f2, form.f2b, form.f3, form.f4, 6, 21, 6, 21, 4)
         Near(0.4, form.PM, 0.000000001)
         Near(2.1962, form.PE, 0.000000001)
