@@ -299,7 +299,7 @@ Partial Public Class Form1
                 zbed = -(z(nd1 + ix)) * cljypix
                 Ux = f2x(ix)
                 Wz = f2z(ix)
-                If slope <> 0.0 And xbed / latspacing <= slope And zbed / cljypix <= -(xbed) / latspacing / slope Then
+                If slope <> 0.0 And xbed / latspacing <= slope And -zbed / cljypix <= -(xbed) / latspacing / slope Then
                     Ux = 0
                     Wz = 0
                     PP = 0
@@ -332,12 +332,12 @@ Partial Public Class Form1
                         PP = 0
                     End If
                     ' Each tracer is moved by one dt step and stored back, so the next pass
-                    ' continues from the new position. Positions are rounded to whole pixels every
-                    ' step.
+                    ' continues from the new position. Only the drawn position is rounded to whole
+                    ' pixels, so moves under half a pixel a step still add up.
                     lx = Math.Round(xbed + Ux * dt * latspacing)
                     ly = Math.Round(zbed + Wz * dt * cljypix)
-                    be(ix, iz) = lx
-                    bf(ix, iz) = ly
+                    be(ix, iz) = xbed + Ux * dt * latspacing
+                    bf(ix, iz) = zbed + Wz * dt * cljypix
                     ' Arrow length is the velocity over one time unit rather than dt, so it is
                     ' 1/dt times the per-step move.
                     lx2b = Math.Round(xbed + Ux * latspacing)
