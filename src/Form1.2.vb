@@ -270,6 +270,7 @@ Partial Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Button5_Click clears this Graphics object, so Button1_Click must run before it. Drawing
         ' through CreateGraphics is not kept when the control repaints.
+        If gBem IsNot Nothing Then gBem.Dispose()
         gBem = PictureBox2.CreateGraphics()
 
         ''Initial domain setup
@@ -300,7 +301,7 @@ Partial Public Class Form1
         'convert
         Dim Lscale As Double = Dp
         d = Dp / Lscale
-        TT = xls = ls / Lscale
+        xls = ls / Lscale
         slope = SL / Lscale
         xls = ls
         slope = SL
