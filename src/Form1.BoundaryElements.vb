@@ -629,7 +629,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Nonefr2_TextChanged(sender As Object, e As EventArgs) Handles Nodefr2.TextChanged
+    Private Sub Nodefr2_TextChanged(sender As Object, e As EventArgs) Handles Nodefr2.TextChanged
 
     End Sub
 
@@ -645,7 +645,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Nonefr1_TextChanged(sender As Object, e As EventArgs) Handles Nodefr1.TextChanged
+    Private Sub Nodefr1_TextChanged(sender As Object, e As EventArgs) Handles Nodefr1.TextChanged
 
     End Sub
 
@@ -658,7 +658,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles Reflection.TextChanged
+    Private Sub Reflection_TextChanged(sender As Object, e As EventArgs) Handles Reflection.TextChanged
 
     End Sub
 
