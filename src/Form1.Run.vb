@@ -5,7 +5,7 @@ Partial Public Class Form1
         ' CreateGraphics draws straight onto the control, so anything drawn is lost when the
         ' picture box repaints; the loop below redraws every frame.
         gBem = PictureBox2.CreateGraphics
-        Dim depth As Double, TP As Double, WH As Double, WX As Double
+        Dim Dp As Double, TP As Double, whp As Double, ls As Double
         Dim slp As Double, delt As Double
         Dim nd1 As Integer, nd2 As Integer, nd3 As Integer, nd4 As Integer
         Dim displ As Double
@@ -14,10 +14,10 @@ Partial Public Class Form1
         Dim Pmin As Double, Pmax As Double, showvel As String, showpart As String
         ' Double.Parse and Integer.Parse use the current culture and throw on empty or non-numeric
         ' text, so every box must hold a number before the run starts.
-        depth = Double.Parse(Depthp.Text)
+        Dp = Double.Parse(Depthp.Text)
         TP = Double.Parse(Periodp.Text)
-        WH = Double.Parse(Wheightp.Text)
-        WX = Double.Parse(Channelp.Text)
+        whp = Double.Parse(Wheightp.Text)
+        ls = Double.Parse(Channelp.Text)
         slp = Double.Parse(SlopeL.Text)
         delt = Double.Parse(Timestepp.Text)
         nd1 = Integer.Parse(Node1.Text)
@@ -39,15 +39,15 @@ Partial Public Class Form1
         showvel = ShowV.Text
         showpart = ShowP.Text
         ' Lengths are scaled by the water depth and times by its square root, so d is always 1.
-        ' For example, depth 2, WH 0.2 and TP 4 give H = 0.1 and TT = 4/1.414 = 2.83.
-        Dim g As Double = depth
-        H = WH / g
-        d = depth / g
-        TT = TP / Math.Sqrt(g)
-        tmin = Pmin / Math.Sqrt(g)
-        tmax = Pmax / Math.Sqrt(g)
-        dt = delt / Math.Sqrt(g)
-        xls = WX
+        ' For example, depth 2, whp 0.2 and TP 4 give H = 0.1 and TT = 4/1.414 = 2.83.
+        Dim Lscale As Double = Dp
+        H = whp / Lscale
+        d = Dp / Lscale
+        TT = TP / Math.Sqrt(Lscale)
+        tmin = Pmin / Math.Sqrt(Lscale)
+        tmax = Pmax / Math.Sqrt(Lscale)
+        dt = delt / Math.Sqrt(Lscale)
+        xls = ls
         slope = slp
         ' Each ndK is the node count of one boundary segment and each nK1 its element count. For
         ' example, nd = 10, 50, 10, 50 gives np = 120, np2 = 60, np3 = 70 and ns = 116.
