@@ -494,9 +494,9 @@ Partial Public Class Form1
                 rrp = aa / bb
                 ' Makes the distance signed by which side of the element the point lies on, so
                 ' h1/h2 change sign across the boundary.
-                Dim Tc As Double = (xj - xr) * (zjj - zr)
-                Dim TT As Double = (xjj - xr) * (zj - zr)
-                If Tc < TT Then
+                Dim v1 As Double = (xj - xr) * (zjj - zr)
+                Dim v2 As Double = (xjj - xr) * (zj - zr)
+                If v1 < v2 Then
                     rrp = -rrp
                 End If
 
