@@ -5,14 +5,14 @@ Partial Public Class Form1
 
 
     Public Sub Bem2D(ByVal U As Double, ByVal x() As Double, ByVal z() As Double, ByVal s() As Double, ByVal n1 As Integer, ByVal n2 As Integer, ByVal n3 As Integer, ByVal n4 As Integer, ByVal nfr1 As Integer, ByVal nfr2 As Integer, ByVal d As Double, ByVal slope As Double, ByVal f1() As Double, ByVal f1b() As Double, ByVal f2() As Double, ByVal f2b() As Double, ByVal f3() As Double, ByVal f4() As Double, ByVal b() As Double)
-        Dim x1, x2, z1, z2, s1, s2, s3, s4 As Double
-        Dim a11, a12, b11, b12 As Double
+        Dim x1, x2, z1, z2, s1, s2 As Double
+        Dim a11, b11 As Double
         Dim xm1, xm2, xm3, xm4, zm1, zm2, zm3, zm4 As Double
         Dim d1, d2, d3, d4 As Double
-        Dim r1, r2, r, hggg, gggg As Double
-        Dim r3, r4, r11, r22, a1, a2, ass, ds, vn, v1, v2 As Double
+        Dim r1, r2, gij, hij As Double
+        Dim r3, r4, r5, r6, r11, r22, a1, a2, aa, ds, vn, v1, v2 As Double
         Dim a3, a4, a5, a9, a10, sn, cs As Double
-        Dim i1, i2, ii, jj, jj1, jj2, m, ss As Integer
+        Dim ii, jj, jj1, jj2, m As Integer
         Dim i, j, jp, jm, nse, npe As Integer
         ' Two-point Gauss rule on each straight element; the weights 1.57735 and 0.42265 used
         ' below are 1 ± 1/sqrt(3), the linear shape function of node j at the two points.
@@ -23,10 +23,7 @@ Partial Public Class Form1
         n11 = n1 - 1 : n21 = n2 - 1 : n31 = n3 - 1 : n41 = n4 - 1
         np2 = n1 + n2 : np3 = np2 + n3 : np = n1 + n2 + n3 + n4
         ns2 = n11 + n21 : ns3 = ns2 + n31 : ns = n11 + n21 + n31 + n41
-        Dim n12 As Integer = n11 - 1
         Dim n22 As Integer = n21 - 1
-        Dim n32 As Integer = n31 - 1
-        Dim n42 As Integer = n41 - 1
         nfr = nfr1 + nfr2
         For i = 1 To np
             For m = 1 To nnn
@@ -81,17 +78,17 @@ Partial Public Class Form1
                             d4 = zm3 + zm4 * alfa
                             r3 = (d1 - x(i))
                             r4 = (d3 - z(i))
-                            r = (d2 - x(i))
-                            s3 = (d4 - z(i))
+                            r5 = (d2 - x(i))
+                            r6 = (d4 - z(i))
                             r11 = Math.Sqrt(r3 * r3 + r4 * r4)
-                            r22 = Math.Sqrt(r * r + s3 * s3)
+                            r22 = Math.Sqrt(r5 * r5 + r6 * r6)
 
                             a1 = x(i) * 2 * zm4 - z(i) * 2 * xm4
                             a2 = z2 * 2 * xm4 - x2 * 2 * zm4
-                            ass = (Math.Abs(a1 + a2))
+                            aa = (Math.Abs(a1 + a2))
                             ds = Math.Sqrt(2 * zm4 * 2 * zm4 + 2 * xm4 * 2 * xm4)
 
-                            vn = ass / ds
+                            vn = aa / ds
                             v1 = (x2 - x(i)) * (zm2 - z(i))
                             v2 = (xm2 - x(i)) * (z2 - z(i))
                             ' The cross-product test flips the sign of the normal distance
@@ -116,16 +113,16 @@ Partial Public Class Form1
                             d4 = zm3 + zm4 * alfa
                             r3 = (d1 - x(i))
                             r4 = (d3 - z(i))
-                            r = (d2 - x(i))
-                            s3 = (d4 - z(i))
+                            r5 = (d2 - x(i))
+                            r6 = (d4 - z(i))
                             r11 = Math.Sqrt(r3 * r3 + r4 * r4)
-                            r22 = Math.Sqrt(r * r + s3 * s3)
+                            r22 = Math.Sqrt(r5 * r5 + r6 * r6)
                             a1 = x(i) * 2 * zm4 - z(i) * 2 * xm4
                             a2 = zm1 * 2 * xm4 - xm1 * 2 * zm4
-                            ass = (Math.Abs(a1 + a2))
+                            aa = (Math.Abs(a1 + a2))
                             ds = Math.Sqrt(2 * zm4 * 2 * zm4 + 2 * xm4 * 2 * xm4)
 
-                            vn = ass / ds
+                            vn = aa / ds
                             v1 = (xm1 - x(i)) * (z2 - z(i))
                             v2 = (x2 - x(i)) * (zm1 - z(i))
                             If v1 < v2 Then vn = -vn
@@ -137,20 +134,20 @@ Partial Public Class Form1
                     End If
 
 
-                    gggg = a11 + b11
+                    hij = a11 + b11
 
-                    hggg = r1 + r2
+                    gij = r1 + r2
 
                     If j = nse Or j = npe Then
-                        gggg = gggg * 2
+                        hij = hij * 2
                     End If
 
                     If i = j Then
-                        gggg = gggg + 1
+                        hij = hij + 1
                     End If
 
-                    hhh(i, j) = gggg
-                    ggg(i, j) = hggg
+                    hhh(i, j) = hij
+                    ggg(i, j) = gij
                 Next
             Next
         Next
