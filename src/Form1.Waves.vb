@@ -454,7 +454,7 @@ Partial Public Class Form1
         '3rd
         z3 = 3 / 64 * b3 * (13 - 4 * r2) / Math.Pow(d1, 7)
 
-        C_Stokes = Math.Sqrt(9.81 / k * th * (1 + b2 * (8 * r3 - 8 * r2 + 9) / 8 / r1))
+        C_Stokes = Math.Sqrt(gr / k * th * (1 + b2 * (8 * r3 - 8 * r2 + 9) / 8 / r1))
         ' Paddle velocity sums the first three harmonics scaled by the Stokes celerity.
         U = z1 * c01 * c1 + z2 * c02 * c2 + z3 * c03 * cc3
         U = U * C_Stokes
@@ -471,7 +471,7 @@ Partial Public Class Form1
         Ce = (Math.Sqrt(gr * d) * (1 + H / 2 / d - 0.15 * (H / d) ^ 3))
         xo = d * Math.Sqrt(4 * H / 3 / (d + H))
         omega = Math.Sqrt(gr / d) * Math.Sqrt(3 / 4 * H / d * (1 + H / d))
-        tc = Math.PI / omega
+        tc = pi / omega
         Leff = 9.57661 / Math.Sqrt(H / d)
         Teff = Leff / Ce
 
@@ -484,7 +484,7 @@ Partial Public Class Form1
         Ce = (Math.Sqrt(gr * d) * (1 + H / 2 / d - 0.15 * (H / d) ^ 3))
         xo = d * Math.Sqrt(4 * H / 3 / (d + H))
         omega = Math.Sqrt(gr / d) * Math.Sqrt(3 / 4 * H / d * (1 + H / d))
-        tc = Math.PI / omega
+        tc = pi / omega
         Leff = 9.57661 / Math.Sqrt(H / d)
         Teff = Leff / Ce
 
@@ -701,10 +701,9 @@ Partial Public Class Form1
     ''' = 2 s and d = 0.5 m give L0 ≈ 6.25 m, kd0 ≈ 0.50 and kd ≈ 0.77.
     ''' </summary>
     Public Sub Newton(ByVal d As Double, ByVal T As Double)
-        Dim twoPi As Double = 2 * Math.PI
         Dim x0, x1, diff, tol, sh, cth, sh2, kd0 As Double
         Dim limit As Integer = 100
-        kd0 = twoPi * d / (9.81 * T * T / twoPi)
+        kd0 = pi2 * d / (gr * T * T / pi2)
         diff = 10
         tol = 0.00001
         x1 = 0
@@ -733,8 +732,8 @@ Partial Public Class Form1
             Loop
         End If
         kd = x1
-        L = twoPi * d / kd
-        C = twoPi * d / T / kd
+        L = pi2 * d / kd
+        C = pi2 * d / T / kd
         sh2 = Math.Sinh(2 * kd)
         Cg = C / 2 * (1 + 2 * kd / sh2)
         k = kd / d
@@ -744,8 +743,7 @@ Partial Public Class Form1
     ''' Parameters kd and k shadow the fields, so only C3, Cg3, k3, L3 and H3 are written.
     ''' </summary>
     Public Sub Newton3(ByVal H As Double, ByVal T As Double, ByVal kd As Double, ByVal k As Double, ByVal c0 As Double)
-        Dim a, b1, b2, b3, b4, b5, b6, b7, b8, a1 As Double
-        Dim twoPi As Double = 2 * Math.PI
+        Dim a, b2, b3, b4, b5, b6, b7, b8, a1 As Double
         a = H / 2
 
         b2 = Math.Sinh(2 * kd)
@@ -762,7 +760,7 @@ Partial Public Class Form1
         C3 = Math.Sqrt((1 + Math.Pow(k * a, 2) * (b3 + 8) / 8 / Math.Pow(b4, 4)) * 9.8 / k * b5)
         Cg3 = c0 / 2 * (b6 + Math.Pow(k * a, 2) / 32 / Math.Pow(b4, 4) * (b7 - b8))
         k3 = k
-        L3 = 9.81 * T * T / twoPi * b5 * (1 + (Math.Pow((k * a), 2) * (b3 + 8)) / 8 / Math.Pow(b4, 4))
+        L3 = gr * T * T / pi2 * b5 * (1 + (Math.Pow((k * a), 2) * (b3 + 8)) / 8 / Math.Pow(b4, 4))
 
         H3 = H * (1 + Math.Pow(a, 2) * Math.Pow(k, 2) * 3 / 16 * (8 * Math.Pow(a1, 6) + 1) / Math.Pow(b4, 6))
     End Sub
