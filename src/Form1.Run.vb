@@ -61,10 +61,6 @@ Partial Public Class Form1
         ns2 = n11 + n21
         ns3 = ns2 + n31
         ns = n11 + n21 + n31 + n41
-        Dim n13 As Integer = n11 - 1
-        Dim n23 As Integer = n21 - 1
-        Dim n33 As Integer = n31 - 1
-        Dim n43 As Integer = n41 - 1
         nfr = nfr1 + nfr2
         ' ReDim gives indices 0 to the bound, and the loops below start at 1, so index 0 is never
         ' read.
@@ -93,8 +89,7 @@ Partial Public Class Form1
         cljxpix = slope * Scalefactor / xls
         latspacing = Scalefactor / xls
         cljypix = Beddy / d
-        Dim cliypix As Integer, cljxpix1 As Integer, cljypix1 As Integer
-        cliypix = Scalefactor + nclx
+        Dim cljxpix1 As Integer, cljypix1 As Integer
         ' These are the tracer grid spacings. For example, a width of 650 gives 600/30 = 20 px,
         ' and Beddy 300 gives 300/21, stored as 14.
         cljxpix1 = Scalefactor / i2sw
@@ -102,24 +97,13 @@ Partial Public Class Form1
         Dim xbed As Double, zbed As Double
         Dim xpt As Double, zpt As Double
         Dim be(i2sw, j1sw) As Double, bf(i2sw, j1sw) As Double
-        Dim cyby1k As Double, cxbx1k As Double, ccly1k As Double, cclx1k As Double
         Dim he As Integer, ix2 As Integer, iz2 As Integer, ix2b As Integer, iz2b As Integer
-        cyby1k = Math.Sinh(kd)
-        cclx1k = Math.Cosh(kd)
-        cxbx1k = cyby1k
-        ccly1k = cclx1k
         Call Newton(d, TT)
         Call BemLayout(x, z, s, b, nd1, nd2, nd3, nd4, nfr1, nfr2, d, xls, slope)
         time = 0.0
         For i = 1 To nd2
             f2(i) = 0.0
         Next
-        Dim nt As Integer
-        nt = 1
-        ' On longer free surfaces, nt = 2 above 100 nodes and 4 above 200, so fewer points are
-        ' plotted.
-        If nd2 > 100 Then nt = 2
-        If nd2 > 200 Then nt = 4
         ' The tracer grid holds pixel positions, starting at the right wall and moving left one
         ' column at a time, and downward from the still water line.
         For ix = 0 To i2sw
@@ -174,7 +158,7 @@ Partial Public Class Form1
             pen.Color = Color.Black
             pen.Width = 1
             Dim xfr1 As Integer, xfr2 As Integer
-            ' The floating body spans nodes np2-nfr to np2-nfr2 at the end of the free-surface
+            ' The dissipation zone spans nodes np2-nfr to np2-nfr2 at the end of the free-surface
             ' segment. It is drawn as a trapezoid from 20 px above the still water line down to
             ' it.
             xfr1 = x(np2 - nfr2) * Scalefactor / xls
@@ -185,7 +169,7 @@ Partial Public Class Form1
                 gBem.DrawLine(pen, nclx, Bedheight, nclx + xfr2, Bedheight)
                 gBem.DrawLine(pen, nclx + xfr1, Beddx, nclx + xfr2, Bedheight)
 
-                ' Hatch lines are spaced 5 px apart across the top of the body.
+                ' Hatch lines are spaced 5 px apart across the top of the zone.
                 i = 1
                 xfr1 = 0
                 Do While xfr1 <= x(np2 - nfr2) * Scalefactor / xls
@@ -203,38 +187,11 @@ Partial Public Class Form1
                     xmp = nfr * Scalefactor / xls
                     gBem.DrawLine(pen, nclx + xmp, Bedheight, nclx + xmp, Beddy + Bedheight)
                 End If
-                For i = 0 To i2sw
-                Next
-                For i = 0 To j1sw
-                Next
-                Dim xxx As Integer, yyy As Integer
-                xxx = cljypix1 / 2
-                yyy = (Math.Round(1.5 * cljypix1))
                 pen.DashStyle = Drawing2D.DashStyle.Dash
                 pen.Color = Color.Gray
                 pen.DashStyle = Drawing2D.DashStyle.Solid
             End If
             If slope <> 0.0 Then
-                Dim yyy As Integer, yyyf As Integer
-                Dim xxx As Integer, xxxf As Integer, xxxs As Integer
-                pen.DashStyle = Drawing2D.DashStyle.Dash
-                For i = 1 To ncly
-                    cly2 = Beddy + Bedheight
-                    If i * cljxpix1 < cljxpix Then
-                        cly2 = i * cljxpix1 / cljxpix * Beddy + Bedheight
-                    End If
-                Next
-                For i = 1 To j1sw
-                    If i * cljypix1 < Beddy Then
-                        xxxf = Math.Round(i * cljypix1 * cljxpix / Beddy)
-                        cly2 = Bedheight + i * cljypix1
-                    End If
-                Next
-                yyy = cljypix1 / 2
-                yyyf = (Math.Round(1.5 * cljypix1))
-                xxx = Math.Round(cljypix1 * cljxpix / Beddy)
-                xxxf = Math.Round(yyy * cljxpix / Beddy)
-                xxxs = Math.Round(yyyf * cljxpix / Beddy)
                 pen.DashStyle = Drawing2D.DashStyle.Dash
                 pen.Color = Color.Gray
             End If
@@ -266,7 +223,7 @@ Partial Public Class Form1
             Next
             Call Bem2D(U, x, z, s, nd1, nd2, nd3, nd4, nfr1, nfr2,
                    d, slope, f1, f1b, f2, f2b, f3, f4, b)
-            Dim lx As Integer, ly As Integer, lxp1 As Integer, lxp2 As Integer, lypn As Integer, lypnp As Integer
+            Dim lx As Integer, ly As Integer, lxp1 As Integer, lypn As Integer, lypnp As Integer
             Dim lx2b As Integer, ly2b As Integer
             pen.Color = Color.Blue
             pen.Width = 3
@@ -279,17 +236,8 @@ Partial Public Class Form1
                 lypnp = (Math.Round(-z(i + nd1 + 1) * cljypix * rr + Bedheight))
                 gBem.DrawLine(pen, lx, lypn, lxp1, lypnp)
             Next
-            Dim nfxx As Integer, size As Integer, nskip As Integer
-            Dim lxly As Integer
             dot = 5
             brush.Color = Color.Black
-            nfxx = 1
-            For i = 1 To (nd2) Step nt
-                lx = (Math.Round(nclx + x(nd1 + i) * latspacing))
-                ly = (Math.Round(-(z(nd1 + i)) * cljypix * rr + Bedheight))
-            Next
-            ly = 0
-            nskip = n21 \ i2sw
             Ux = 0.0
             Wz = 0.0
             PP = 0.0
