@@ -424,7 +424,7 @@ Partial Public Class Form1
     End Sub
 
     Public Sub StokesWave(ByVal time As Double, ByVal d As Double, ByVal H As Double, ByVal TT As Double)
-        Dim c1, c2, cc3, a12, b1, b2, b3, d1, d2, d3, c01, c02, c03, th, r1, r2, r3, z1, z2, z3 As Double
+        Dim c1, c2, cc3, a12, b1, b2, b3, d1, c01, c02, c03, th, r1, r2, r3, z1, z2, z3 As Double
 
         If time = 0 Then Call Newton(d, TT)
 
@@ -437,8 +437,6 @@ Partial Public Class Form1
         b2 = b1 * b1
         b3 = b1 * b2
         d1 = Math.Sinh(kd)
-        d2 = Math.Sinh(2 * kd)
-        d3 = Math.Sinh(3 * kd)
         c01 = Math.Cosh(kd)
         c02 = Math.Cosh(2 * kd)
         c03 = Math.Cosh(3 * kd)
@@ -495,8 +493,6 @@ Partial Public Class Form1
     End Sub
 
     Public Sub HyperbolicProperty(ByVal d As Double, ByVal H As Double, ByVal TT As Double)
-        Dim a1, a2, a3 As Double
-
         gr = 9.81
         Hd = H / d
 
@@ -510,9 +506,6 @@ Partial Public Class Form1
         delta = k1 * H
         ht = d - delta
 
-        a1 = k1h1 * Hd * (1 - 5 / 4 * k1h1 * Hd)
-        a2 = (1 + 2 * k1h) * Hd * Hd * 5 / 4
-        a3 = k1h1 * Hd * k1 * (1 - k1h1 * hh * (k1 - 1 / 4))
         C_Hyper = (1 - 0.5 * k1h) * (1 + k1h1 * Hd * (1 / 2 - k1) + (1 + 2 * k1h) * Hd * Hd * (k1 * (k1 - 1 / 4) - 3 / 20)) * Math.Sqrt(gr * d)
 
         L_Hyper = (1 - 1.5 * k1h) * 4 * kk / Math.Sqrt(3) * Math.Sqrt(d / H) / (1 - (1 + k1h) * 5 / 8 * Hd) * d
@@ -550,12 +543,11 @@ Partial Public Class Form1
 
     Public Sub JONSWAPWave(ByVal time As Double, ByVal tmin As Double, ByVal tmax As Double, ByVal H As Double, ByVal TT As Double, ByVal nspec As Integer)
         Dim dif As Double
-        Dim fr3, fr4, df, omega5 As Double
+        Dim fr3, fr4, omega5 As Double
         Dim i, istart, n555 As Integer
         fr3 = 1 / tmin
         fr4 = 1 / tmax
         dif = (fr3 - fr4) / nspec
-        df = (tmax - tmin) / nspec
 
         gamma = 3.3
         alpha = 0.0624 / (0.23 + 0.0336 * gamma - 0.185 / (1.9 + gamma))
@@ -610,12 +602,11 @@ Partial Public Class Form1
 
     Public Sub BM0Wave(ByVal time As Double, ByVal tmin As Double, ByVal tmax As Double, ByVal H As Double, ByVal TT As Double, ByVal nspec As Integer)
         Dim dif As Double
-        Dim fr3, fr4, df, g1, d2, p1, p2, fq, xx, gg, omega5 As Double
+        Dim fr3, fr4, g1, d2, p1, p2, fq, xx, gg, omega5 As Double
         Dim i, istart, n555 As Integer
         fr3 = 1 / tmin
         fr4 = 1 / tmax
         dif = (fr3 - fr4) / nspec
-        df = (tmax - tmin) / nspec
         g1 = 0.257 * H * H
         d2 = TT ^ (-4)
         p2 = -1.03 * d2
@@ -654,12 +645,11 @@ Partial Public Class Form1
 
     Public Sub BMSWave(ByVal time As Double, ByVal tmin As Double, ByVal tmax As Double, ByVal H As Double, ByVal TT As Double, ByVal nspec As Integer)
         Dim dif As Double
-        Dim fr3, fr4, df, g1, d2, p1, p2, fq, xx, gg, omega5 As Double
+        Dim fr3, fr4, g1, d2, p1, p2, fq, xx, gg, omega5 As Double
         Dim i, istart, n555 As Integer
         fr3 = 1 / tmin
         fr4 = 1 / tmax
         dif = (fr3 - fr4) / nspec
-        df = (tmax - tmin) / nspec
         g1 = 0.205 * H ^ 2
         d2 = TT ^ (-4)
         p2 = -0.75 * d2
