@@ -45,8 +45,6 @@ Partial Public Class Form1
             x(i + n1) = xls - (xls / n21) * (i - 1)
 
         Next
-        For i = 3 To n2 - 2
-        Next
         For i = 1 To n3
             x(i + np2) = (slope / n31) * (i - 1)
             z(i + np2) = -(d / n31) * (i - 1)
