@@ -3,8 +3,6 @@ Imports System.Drawing.Text
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "Verification"
-
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         ' Parse throws FormatException on blank boxes. Button3_Click must fill the node and gauge
         ' fields first, and Button5_Click empties them.
@@ -22,9 +20,7 @@ Partial Public Class Form1
         If Wtype = "JONSWAP" Or Wtype = "BM0" Or Wtype = "BMS" Then
         End If
     End Sub
-#End Region
 
-#Region "Scaling"
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim Dp As Double = Double.Parse(Depthp.Text)
         Dim Tp As Double = Double.Parse(Periodp.Text)
@@ -155,10 +151,6 @@ Partial Public Class Form1
             DtoL.Visible = False
         End If
     End Sub
-#End Region
-
-#Region "Domain"
-#Region "Length and depth"
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim Dp As Double = Double.Parse(Depthp.Text)
@@ -265,7 +257,6 @@ Partial Public Class Form1
 
 
     End Sub
-#End Region
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Button5_Click clears this Graphics object, so Button1_Click must run before it. Drawing
@@ -357,7 +348,6 @@ Partial Public Class Form1
         End If
 
     End Sub
-#End Region
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         ' This restores the regular-wave layout and blanks the inputs. Button2_Click,
