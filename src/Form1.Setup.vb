@@ -1,5 +1,3 @@
-Imports System.Drawing.Text
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
@@ -16,9 +14,6 @@ Partial Public Class Form1
         ' to even.
         Dim gg3 As Integer = Double.Parse(Guage3.Text)
         Dim gg4 As Integer = Double.Parse(Guage4.Text)
-
-        If Wtype = "JONSWAP" Or Wtype = "BM0" Or Wtype = "BMS" Then
-        End If
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -86,14 +81,10 @@ Partial Public Class Form1
 
         ' Gauges sit at fixed offsets from the end of the second section. With n2 = 241 they are
         ' 20, 206, 211 and 226. n2 must exceed 35 for every gauge index to be positive.
-        Dim c1 As Integer = 20
-        Dim c2 As Integer = n2 - 35
-        Dim c3 As Integer = n2 - 30
-        Dim c4 As Integer = n2 - 15
-        Guage1.Text = c1
-        Guage2.Text = c2
-        Guage3.Text = c3
-        Guage4.Text = c4
+        Guage1.Text = 20
+        Guage2.Text = n2 - 35
+        Guage3.Text = n2 - 30
+        Guage4.Text = n2 - 15
 
         Node1.Text = n1.ToString
         Node2.Text = n2.ToString
@@ -106,8 +97,7 @@ Partial Public Class Form1
             Period.Text = TT.ToString("f3")
             WaveL.Text = L.ToString("f3")
             ' Because d is always 1, this ratio equals 1 / L. For example, L = 5 gives 0.200.
-            Dim DtoLL As Double = d / L
-            DtoL.Text = DtoLL.ToString("f3")
+            DtoL.Text = (d / L).ToString("f3")
         End If
 
         If Wtype = "Stokes" Then
@@ -116,8 +106,7 @@ Partial Public Class Form1
             WaveL.Text = L3.ToString("f3")
             Wheight.Text = H3.ToString("f3")
             Period.Text = TT.ToString("f3")
-            Dim DtoLL As Double = d / L3
-            DtoL.Text = DtoLL.ToString("f3")
+            DtoL.Text = (d / L3).ToString("f3")
         End If
 
         If Wtype = "Soliton" Then
@@ -136,8 +125,7 @@ Partial Public Class Form1
             WaveL.Text = L_Hyper.ToString("f3")
             Wheight.Text = H.ToString("f3")
             Period.Text = TT.ToString("f3")
-            Dim DtoLL As Double = d / L_Hyper
-            DtoL.Text = DtoLL.ToString("f3")
+            DtoL.Text = (d / L_Hyper).ToString("f3")
         End If
 
         If Wtype = "JONSWAP" Or Wtype = "BM0" Or Wtype = "BMS" Then
@@ -170,8 +158,6 @@ Partial Public Class Form1
 
         End If
 
-        Dim pp As String = ShowP.Text
-        Dim vv As String = ShowV.Text
         'convert
         Dim Lscale As Double = Dp
         Dim Tp As Double = 3.0
@@ -418,12 +404,10 @@ Partial Public Class Form1
     ''' previous value.
     ''' </summary>
     Sub WaveSelect()
-        Dim things As Integer
+        Dim itemIndex As Integer
         If CheckedListBox1.CheckedItems.Count <> 0 Then
-            Dim result As String = ""
-            For things = 0 To CheckedListBox1.CheckedItems.Count - 1
-                result = result & ":" & CheckedListBox1.CheckedItems(things).ToString & vbCrLf
-                Wtype = CheckedListBox1.CheckedItems(things).ToString
+            For itemIndex = 0 To CheckedListBox1.CheckedItems.Count - 1
+                Wtype = CheckedListBox1.CheckedItems(itemIndex).ToString
 
             Next
 
