@@ -14,9 +14,8 @@ Partial Public Class Form1
         Dim a3, a4, a5, a9, a10, sn, cs As Double
         Dim ii, jj, jj1, jj2, m As Integer
         Dim i, j, jp, jm, nse, npe As Integer
-        ' Two-point Gauss rule on each straight element; the weights 1.57735 and 0.42265 used
-        ' below are 1 ± 1/sqrt(3), the linear shape function of node j at the two points.
-        Dim alfa As Double = 0.57735 '1/sqrt(3)
+        ' Two-point Gauss rule at ±zg (1/sqrt(3)) on each straight element; the weights 1.57735
+        ' and 0.42265 used below are 1 ± zg, the linear shape function of node j at the two points.
         Dim nnn As Integer = 4
         ' These counts are written to the fields, while the arguments shadow the like-named
         ' fields; the arrays passed in are changed in place.
@@ -72,10 +71,10 @@ Partial Public Class Form1
                             xm4 = (xm2 - x2) / 2
                             zm3 = (zm2 + z2) / 2
                             zm4 = (zm2 - z2) / 2
-                            d1 = xm3 + xm4 * (-alfa)
-                            d3 = zm3 + zm4 * (-alfa)
-                            d2 = xm3 + xm4 * alfa
-                            d4 = zm3 + zm4 * alfa
+                            d1 = xm3 + xm4 * (-zg)
+                            d3 = zm3 + zm4 * (-zg)
+                            d2 = xm3 + xm4 * zg
+                            d4 = zm3 + zm4 * zg
                             r3 = (d1 - x(i))
                             r4 = (d3 - z(i))
                             r5 = (d2 - x(i))
@@ -107,10 +106,10 @@ Partial Public Class Form1
                             xm4 = (x2 - xm1) / 2
                             zm3 = (z2 + zm1) / 2
                             zm4 = (z2 - zm1) / 2
-                            d1 = xm3 + xm4 * (-alfa)
-                            d3 = zm3 + zm4 * (-alfa)
-                            d2 = xm3 + xm4 * alfa
-                            d4 = zm3 + zm4 * alfa
+                            d1 = xm3 + xm4 * (-zg)
+                            d3 = zm3 + zm4 * (-zg)
+                            d2 = xm3 + xm4 * zg
+                            d4 = zm3 + zm4 * zg
                             r3 = (d1 - x(i))
                             r4 = (d3 - z(i))
                             r5 = (d2 - x(i))
